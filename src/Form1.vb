@@ -88,6 +88,8 @@ Public Class Form1
 
 		MsgBox("Your 15 mins trial has ended, You can re-run the program for another 15 mins or" & vbCrLf & _
 				"Activate the program by re-running the program and entering a validserial number when prompted.")
+		' Mono ignores Close on a disabled form.
+		Me.Enabled = True
 		Me.Close()
 	End Sub
 	Private Sub ToolStripButton7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ToolStripButton7.Click
@@ -205,5 +207,21 @@ Public Class Form1
 	End Sub
 	Private Sub ByCountryToolStripMenuItem1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles ByCountryToolStripMenuItem1.Click
 		DisplayChannels("country", "radio")
+	End Sub
+	Public Sub DisplayChannels(ByVal by As String, ByVal type As String)
+		Try
+			' One top-level node for each value of the attribute named by "by", each channel under it.
+			Dim channels As XDocument = XDocument.Load("http://" & rebrandsite & "/" & type & ".xml")
+			TreeView1.Nodes.Clear()
+			For Each channel As XElement In channels.Root.Elements("channel")
+				Dim group As String = channel.Attribute(by).Value
+				If Not TreeView1.Nodes.ContainsKey(group) Then
+					TreeView1.Nodes.Add(group, group)
+				End If
+				TreeView1.Nodes(group).Nodes.Add(channel.@name).Tag = channel.@url
+			Next
+		Catch ex As Exception
+			MsgBox("Error: " & ex.Message & vbCr)
+		End Try
 	End Sub
 End Class

@@ -1,0 +1,2 @@
+<!-- Stand-in for the channel site's extras page. -->
+<html><body>Extras.</body></html>
