@@ -131,6 +131,7 @@ Public Class Form1
 					TreeView1.Refresh()
 					showfaves()
 				End If
+				RegKey.Close()
 			End If
 		Catch ex As Exception
 			MsgBox("You must select a channel before you can" & vbCrLf & "add it to faves")
@@ -147,6 +148,7 @@ Public Class Form1
 				TreeView1.Nodes.Clear()
 				TreeView1.Refresh()
 				showfaves()
+				RegKey.Close()
 				RegKey = Nothing
 			End If
 		Catch ex As Exception
@@ -171,6 +173,7 @@ Public Class Form1
 				TreeView1.Nodes.Add(faves(k)).Tag = RegKey.GetValue(faves(k))
 				Application.DoEvents()
 			Next
+			RegKey.Close()
 		Catch ex As Exception
 			MsgBox("You must add some channels to the faves" & vbCrLf & "before you can view them")
 		End Try
