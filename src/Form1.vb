@@ -141,7 +141,6 @@ Public Class Form1
 		Try
 			If TreeView1.SelectedNode.Text.Length > 1 Then
 				Dim RegKey As Microsoft.Win32.RegistryKey
-				RegKey = My.Computer.Registry.CurrentUser
 				' A missing key or value throws here, and the Catch below reports it.
 				RegKey = My.Computer.Registry.CurrentUser.OpenSubKey("Software\" & appname & "\Faves\", True)
 				RegKey.DeleteValue(TreeView1.SelectedNode.Text)
